@@ -108,7 +108,7 @@ Public Class Form1
         If tbOutput.Text.Length > 0 Then
             Try
                 Dim pathname As String
-                pathname = tbOutput.Text.Substring(0, tbOutput.Text.LastIndexOf("\"))
+                pathname = tbOutput.Text.Substring(0, tbOutput.Text.LastIndexOf(IO.Path.DirectorySeparatorChar))
 
                 'Delete output files
                 For Each filename As String In My.Computer.FileSystem.GetFiles(pathname)

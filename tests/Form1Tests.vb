@@ -96,6 +96,17 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub ClosingRemovesDecCopyAndTmpFilesOnly()
+        Save(Path.Combine(dir, "update.sbu"))
+        LoadFile(Path.Combine(dir, "update.sbu"))
+        WriteFile("left.tmp", "")
+        WriteFile("keep.sql", "")
+
+        Run(AddressOf form.Close)
+        Assert.Equal({"keep.sql", "update.sbu"}, FileNames())
+    End Sub
+
+    <Fact>
     Public Sub WrongPassphraseDoesNotGiveBackTheText()
         Dim operations As New SB_AdvCrypt.Encryption.FileOperations
         Dim decrypted As String = Path.Combine(dir, "update.dec")
