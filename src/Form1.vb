@@ -5,6 +5,7 @@ Public Class Form1
     Dim inFileName As String
     Dim outFileName As String
     Dim copyfile As String
+    Dim createdFiles As New List(Of String)
 
     Public SupportScript As Boolean = False
 
@@ -24,8 +25,10 @@ Public Class Form1
                     inFileName = OpenFileDialog1.FileName
                     copyfile = inFileName.Substring(0, inFileName.Length - 3) & "copy"
                     My.Computer.FileSystem.CopyFile(inFileName, copyfile, True)
+                    createdFiles.Add(copyfile)
                     outFileName = inFileName.Substring(0, inFileName.Length - 3) & "dec"
                     SBC.DecryptFileRC2(copyfile, outFileName, "<encryption-passphrase>")
+                    createdFiles.Add(outFileName)
 
                     Dim line As String
                     line = My.Computer.FileSystem.ReadAllText(outFileName)
@@ -36,8 +39,10 @@ Public Class Form1
                     inFileName = OpenFileDialog1.FileName
                     copyfile = inFileName.Substring(0, inFileName.Length - 3) & "copy"
                     My.Computer.FileSystem.CopyFile(inFileName, copyfile, True)
+                    createdFiles.Add(copyfile)
                     outFileName = inFileName.Substring(0, inFileName.Length - 3) & "dec"
                     SBC.DecryptFileRC2(copyfile, outFileName, "<encryption-passphrase>")
+                    createdFiles.Add(outFileName)
 
                     Dim line As String
                     line = My.Computer.FileSystem.ReadAllText(outFileName)
@@ -72,6 +77,7 @@ Public Class Form1
                 inFileName = outFileName.Substring(0, outFileName.Length - 3) & "tmp"
 
                 My.Computer.FileSystem.WriteAllText(inFileName, rtbFileData.Text, False, System.Text.Encoding.Default)
+                createdFiles.Add(inFileName)
 
                 SBC.EncryptFileRC2(inFileName, tbOutput.Text, "<encryption-passphrase>")
 
@@ -110,9 +116,9 @@ Public Class Form1
                 Dim pathname As String
                 pathname = tbOutput.Text.Substring(0, tbOutput.Text.LastIndexOf(IO.Path.DirectorySeparatorChar))
 
-                'Delete output files
+                'Delete the output files that this window created
                 For Each filename As String In My.Computer.FileSystem.GetFiles(pathname)
-                    If filename.EndsWith(".dec") Or filename.EndsWith(".tmp") Or filename.EndsWith(".copy") Then
+                    If createdFiles.Contains(filename) AndAlso (filename.EndsWith(".dec") Or filename.EndsWith(".tmp") Or filename.EndsWith(".copy")) Then
                         My.Computer.FileSystem.DeleteFile((filename))
                     End If
                 Next

@@ -96,14 +96,14 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub ClosingRemovesDecCopyAndTmpFilesOnly()
+    Public Sub ClosingRemovesOnlyTheDecCopyAndTmpFilesItMade()
         Save(Path.Combine(dir, "update.sbu"))
         LoadFile(Path.Combine(dir, "update.sbu"))
-        WriteFile("left.tmp", "")
+        WriteFile("notes.tmp", "")
         WriteFile("keep.sql", "")
 
         Run(AddressOf form.Close)
-        Assert.Equal({"keep.sql", "update.sbu"}, FileNames())
+        Assert.Equal({"keep.sql", "notes.tmp", "update.sbu"}, FileNames())
     End Sub
 
     <Fact>
