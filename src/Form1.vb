@@ -31,7 +31,7 @@ Public Class Form1
                     createdFiles.Add(outFileName)
 
                     Dim line As String
-                    line = My.Computer.FileSystem.ReadAllText(outFileName)
+                    line = My.Computer.FileSystem.ReadAllText(outFileName, System.Text.Encoding.Default)
                     rtbFileData.Text = line
 
                 ElseIf OpenFileDialog1.FileName.EndsWith(".hms") Then
@@ -45,7 +45,7 @@ Public Class Form1
                     createdFiles.Add(outFileName)
 
                     Dim line As String
-                    line = My.Computer.FileSystem.ReadAllText(outFileName)
+                    line = My.Computer.FileSystem.ReadAllText(outFileName, System.Text.Encoding.Default)
                     rtbFileData.Text = line
 
                 Else
