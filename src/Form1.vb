@@ -14,7 +14,7 @@ Public Class Form1
         'Browse for file
 
         OpenFileDialog1.Multiselect = False
-        OpenFileDialog1.ShowDialog()
+        If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
 
         Try
 
@@ -105,7 +105,7 @@ Public Class Form1
         End If
 
         'use SaveFileDialog1 to obtain path & output filename
-        SaveFileDialog1.ShowDialog()
+        If SaveFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
 
         If SaveFileDialog1.FileName.Length > 0 Then tbOutput.Text = SaveFileDialog1.FileName
     End Sub

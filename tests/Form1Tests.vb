@@ -23,13 +23,13 @@ Public Class Form1Tests
         Return Directory.GetFiles(dir).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f).ToArray()
     End Function
 
-    'Runs the action on the shown form, closing each file dialog or message box that it opens
-    Private Sub Run(ByVal action As Action)
+    'Runs the action on the shown form, accepting (or else closing) each file dialog or message box that it opens
+    Private Sub Run(ByVal action As Action, Optional ByVal accept As Boolean = True)
         form.Show()
         Using timer As New Timer With {.Interval = 100}
             AddHandler timer.Tick, Sub()
                                        For Each opened In Application.OpenForms.Cast(Of Form)().Where(Function(f) f IsNot form).ToList()
-                                           opened.Close()
+                                           If accept Then opened.AcceptButton.PerformClick() Else opened.Close()
                                        Next
                                    End Sub
             timer.Start()
@@ -48,11 +48,15 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub LoadSqlShowsItsTextAndNamesTheSbuOutput()
+    Public Sub LoadSqlShowsItsTextAndNamesTheSbuOutputUnlessCancelled()
         LoadFile(WriteFile("update.sql", "SELECT 1;"))
 
         Assert.Equal("SELECT 1;", form.rtbFileData.Text)
         Assert.Equal(Path.Combine(dir, "update.sbu"), form.tbOutput.Text)
+
+        form.rtbFileData.Text = "SELECT 2;"
+        Run(AddressOf form.btnLoad.PerformClick, False)
+        Assert.Equal("SELECT 2;", form.rtbFileData.Text)
     End Sub
 
     <Fact>
