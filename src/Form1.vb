@@ -30,9 +30,7 @@ Public Class Form1
                     SBC.DecryptFileRC2(copyfile, outFileName, "<encryption-passphrase>")
                     createdFiles.Add(outFileName)
 
-                    Dim line As String
-                    line = My.Computer.FileSystem.ReadAllText(outFileName, System.Text.Encoding.Default)
-                    rtbFileData.Text = line
+                    rtbFileData.Text = My.Computer.FileSystem.ReadAllText(outFileName, System.Text.Encoding.Default)
 
                 ElseIf OpenFileDialog1.FileName.EndsWith(".hms") Then
 
@@ -44,16 +42,12 @@ Public Class Form1
                     SBC.DecryptFileRC2(copyfile, outFileName, "<encryption-passphrase>")
                     createdFiles.Add(outFileName)
 
-                    Dim line As String
-                    line = My.Computer.FileSystem.ReadAllText(outFileName, System.Text.Encoding.Default)
-                    rtbFileData.Text = line
+                    rtbFileData.Text = My.Computer.FileSystem.ReadAllText(outFileName, System.Text.Encoding.Default)
 
                 Else
                     inFileName = OpenFileDialog1.FileName
 
-                    Dim line As String
-                    line = My.Computer.FileSystem.ReadAllText(inFileName)
-                    rtbFileData.Text = line
+                    rtbFileData.Text = My.Computer.FileSystem.ReadAllText(inFileName)
 
                 End If
 
