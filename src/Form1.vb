@@ -113,7 +113,7 @@ Public Class Form1
                 'Delete the output files that this window created
                 For Each filename As String In My.Computer.FileSystem.GetFiles(pathname)
                     If createdFiles.Contains(filename) AndAlso (filename.EndsWith(".dec") Or filename.EndsWith(".tmp") Or filename.EndsWith(".copy")) Then
-                        My.Computer.FileSystem.DeleteFile((filename))
+                        My.Computer.FileSystem.DeleteFile(filename)
                     End If
                 Next
 
